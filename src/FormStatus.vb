@@ -38,14 +38,16 @@ Public Class FormStatus
 
     Private Sub timRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timRefresh.Tick
         Dim Rows() As DataRow
-        If Module1.oSpeechTable.Rows.Count > oDvSpeech.Rows.Count Then
-            ' Assumes ids count up from zero in row order. With 5 rows shown, this selects ids of
-            ' 5 and up. Rows with an empty Status are not imported.
-            Rows = Module1.oSpeechTable.Select("id+1 > " & oDvSpeech.Rows.Count & " and Status <> ''")
-            For Each Row As DataRow In Rows
-                oDvSpeech.ImportRow(Row)
-            Next
-        End If
+        SyncLock Module1.oSpeechTable
+            If Module1.oSpeechTable.Rows.Count > oDvSpeech.Rows.Count Then
+                ' Assumes ids count up from zero in row order. With 5 rows shown, this selects ids of
+                ' 5 and up. Rows with an empty Status are not imported.
+                Rows = Module1.oSpeechTable.Select("id+1 > " & oDvSpeech.Rows.Count & " and Status <> ''")
+                For Each Row As DataRow In Rows
+                    oDvSpeech.ImportRow(Row)
+                Next
+            End If
+        End SyncLock
 
     End Sub
 

@@ -48,7 +48,7 @@ Public MustInherit Class ProgramTest
 
     ''' <summary>Data.xml as saved.</summary>
     Protected Shared Function Saved() As DataSet
-        Dim oSaved As New DataSet
+        Dim oSaved As DataSet = oData.Clone
         oSaved.ReadXml(DataFile)
         Return oSaved
     End Function
@@ -87,7 +87,11 @@ Public MustInherit Class ProgramTest
         Pause(600)
         If aLines.Length > 0 Then File.AppendAllText(LogFile, String.Join(vbCrLf, aLines) & vbCrLf)
         Pause(700)
-        WaitFor(Function() oSpeechTable.Select("Status=''").Length = 0)
+        WaitFor(Function()
+                    SyncLock oSpeechTable
+                        Return oSpeechTable.Select("Status=''").Length = 0
+                    End SyncLock
+                End Function)
         StopReading()
         Return Spoken.ToString.Substring(nStart)
     End Function

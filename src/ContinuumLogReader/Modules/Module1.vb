@@ -522,7 +522,10 @@ Module Module1
                         oSpeechRow("Text") = cText
                         oSpeechRow("Word") = aString.Length
 
-                        oSpeechTable.Rows.Add(oSpeechRow)
+                        ' The speech thread and the status window read this table while rows are added.
+                        SyncLock oSpeechTable
+                            oSpeechTable.Rows.Add(oSpeechRow)
+                        End SyncLock
                     End If
                 End If
                 cLine = oReader.ReadLine
@@ -606,31 +609,33 @@ Module Module1
         Dim oSettingRow As DataRow = oData.Tables("Setting").Rows(0)
 
         While RunningThread = True
-            oDataRows = oSpeechTable.Select("Status=''")
-            If oDataRows.Length > 0 Then
-                InitVoice(ModuleVoice)
+            SyncLock oSpeechTable
+                oDataRows = oSpeechTable.Select("Status=''")
+                If oDataRows.Length > 0 Then
+                    InitVoice(ModuleVoice)
 
-                '// Check if we reach the maximim number of words to read, then skip and speak skip
-                If oSpeechTable.Compute("sum(Word)", "Status=''") > oSettingRow("VoiceSkipToEnd") And _
-                   oSettingRow("LogReaderMode") = False Then
-                    SpeakVoice(ModuleVoice, True)
-                    SpeakVoice(ModuleVoice, "Skip")
-                    For Each oDataRow In oDataRows
-                        oDataRow("Status") = "Skip"
-                    Next
-                Else
-                    Try
-                        oDataRows(0)("Status") = "Read"
-                        cText = oDataRows(0)("Text")
+                    '// Check if we reach the maximim number of words to read, then skip and speak skip
+                    If oSpeechTable.Compute("sum(Word)", "Status=''") > oSettingRow("VoiceSkipToEnd") And _
+                       oSettingRow("LogReaderMode") = False Then
+                        SpeakVoice(ModuleVoice, True)
+                        SpeakVoice(ModuleVoice, "Skip")
+                        For Each oDataRow In oDataRows
+                            oDataRow("Status") = "Skip"
+                        Next
+                    Else
+                        Try
+                            oDataRows(0)("Status") = "Read"
+                            cText = oDataRows(0)("Text")
 
-                        SpeakVoice(ModuleVoice, cText)
-                    Catch ex As Exception
-                        MessageBox.Show(ex.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                        StopReading()
-                        Exit While
-                    End Try
+                            SpeakVoice(ModuleVoice, cText)
+                        Catch ex As Exception
+                            MessageBox.Show(ex.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            StopReading()
+                            Exit While
+                        End Try
+                    End If
                 End If
-            End If
+            End SyncLock
 
             Try
                 Threading.Thread.Sleep(250)
