@@ -672,6 +672,7 @@ Partial Class FormSetting
         'btnSave
         '
         Me.btnSave.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnSave.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnSave.Location = New System.Drawing.Point(350, 281)
         Me.btnSave.Name = "btnSave"
         Me.btnSave.Size = New System.Drawing.Size(75, 23)

@@ -286,8 +286,8 @@ Public Class FormSetting
 
     Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
         If grdHotkey.CurrentRow IsNot Nothing Then
-            ' Removing the grid row also removes it from oHotkeyGrid, which Save reads.
-            grdHotkey.Rows.Remove(grdHotkey.CurrentRow)
+            ' Deleting the bound row removes it from oHotkeyGrid, which Save reads, and so from the grid.
+            CType(grdHotkey.CurrentRow.DataBoundItem, DataRowView).Delete()
         End If
     End Sub
 
