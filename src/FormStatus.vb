@@ -12,6 +12,7 @@ Public Class FormStatus
         grdStatus.DataSource = oDvSpeech
         ' The sort is set on the bound view, so rows imported later also show newest first.
         grdStatus.Sort(grdStatus.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+        oDvSpeech.DefaultView.Sort = "Id DESC"
         ' These widths assume the speech table has at least six columns.
         grdStatus.Columns(0).Width = 50
         grdStatus.Columns(1).Width = 50

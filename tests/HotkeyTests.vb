@@ -59,26 +59,27 @@ Public Class HotkeyTests
     End Sub
 
     <Fact>
-    Public Sub StartSkipStopAndExitHotkeysRunTheirActions()
+    Public Sub SkipStopStartAndExitHotkeysRunTheirActions()
         Setting("NameLength") = 12
         Setting("LogFile") = LogFile
-        SaveHotkeysAndRestart("Action : Start", "Action : Skip", "Action : Stop", "Exit")
+        SaveHotkeysAndRestart("Action : Skip", "Action : Stop", "Action : Start", "Exit")
+        oSpeechTable.Rows.Add(0, "Team", "SamplePilot", "", "Sample Pilot, never heard", 4)
 
         PressHotkey(0)
-        Assert.True(RunningThread)
-        Assert.Contains(">Start<", Spoken.ToString)
-
-        oSpeechTable.Rows.Add(0, "Team", "SamplePilot", "", "Sample Pilot, never heard", 4)
-        PressHotkey(1)
         Assert.True(RunningThread)
         Assert.Equal("Skip", oSpeechTable.Rows(0)("Status"))
         Assert.Contains(">Skip<", Spoken.ToString)
 
-        PressHotkey(2)
+        PressHotkey(1)
         Assert.False(RunningThread)
         Assert.Contains(">Stop<", Spoken.ToString)
 
+        PressHotkey(2)
+        Assert.True(RunningThread)
+        Assert.Contains(">Start<", Spoken.ToString)
+
         PressHotkey(3)
+        Assert.False(RunningThread)
         Assert.False(Main.Visible)
         Assert.Contains(">Exiting<", Spoken.ToString)
         Assert.DoesNotContain("never heard", Spoken.ToString)
