@@ -12,6 +12,6 @@ done
 # The runner sits beside the tests, so Application.StartupPath, where Data.xml is kept, is there.
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48
 cp "$runner"/* tests/bin/Debug/net48/
-run=(mono tests/bin/Debug/net48/xunit.console.exe tests/bin/Debug/net48/ContinuumLogReader.Tests.dll -noshadow -parallel none)
+run=(timeout 900 mono tests/bin/Debug/net48/xunit.console.exe tests/bin/Debug/net48/ContinuumLogReader.Tests.dll -noshadow -parallel none)
 if [ -z "${DISPLAY:-}" ]; then run=(xvfb-run -a "${run[@]}"); fi
 MONO_IOMAP=all "${run[@]}"

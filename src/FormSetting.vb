@@ -122,6 +122,8 @@ Public Class FormSetting
         If odialog.ShowDialog() = DialogResult.OK Then
             sFile = odialog.FileName
             txbLogFile.Text = sFile
+            ' The box never had focus, so its binding is written here rather than on validation.
+            txbLogFile.DataBindings("Text").WriteValue()
         End If
     End Sub
 

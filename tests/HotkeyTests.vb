@@ -77,6 +77,8 @@ Public Class HotkeyTests
         PressHotkey(2)
         Assert.True(RunningThread)
         Assert.Contains(">Start<", Spoken.ToString)
+        ' The reader has opened the log before the test ends and deletes it.
+        Pause(500)
 
         PressHotkey(3)
         Assert.False(RunningThread)

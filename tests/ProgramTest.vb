@@ -36,6 +36,9 @@ Public MustInherit Class ProgramTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A message box left open by a failed test would keep its thread, and so the run, alive.
+        Do While CloseMessageBox(0) IsNot Nothing
+        Loop
         If Not Main.IsDisposed Then Main.Close()
         File.Delete(LogFile)
     End Sub
@@ -97,9 +100,9 @@ Public MustInherit Class ProgramTest
     End Function
 
     ''' <summary>Waits for the message box that the program shows, closes it and returns its text.</summary>
-    Protected Shared Function CloseMessageBox() As String
-        Dim dStop As DateTime = DateTime.Now.AddSeconds(10)
-        Do While DateTime.Now < dStop
+    Protected Shared Function CloseMessageBox(Optional ByVal nSeconds As Integer = 10) As String
+        Dim dStop As DateTime = DateTime.Now.AddSeconds(nSeconds)
+        Do
             Try
                 For Each oForm As Form In Application.OpenForms
                     If oForm.GetType.Name = "MessageBoxForm" AndAlso oForm.IsHandleCreated Then
@@ -112,7 +115,7 @@ Public MustInherit Class ProgramTest
                 ' The list of open forms changed while it was read.
             End Try
             Thread.Sleep(50)
-        Loop
+        Loop While DateTime.Now < dStop
         Return Nothing
     End Function
 
