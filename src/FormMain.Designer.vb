@@ -77,7 +77,7 @@ Partial Class FormMain
         Me.Controls.Add(Me.mnuMain)
         Me.MainMenuStrip = Me.mnuMain
         Me.Name = "FormMain"
-        Me.Text = "Continuum Log Reader"
+        Me.Text = "Log Reader"
         Me.mnuMain.ResumeLayout(False)
         Me.mnuMain.PerformLayout()
         Me.ResumeLayout(False)
