@@ -87,9 +87,9 @@ Public MustInherit Class ProgramTest
         If CStr(Setting("NameLength")) = "0" Then Setting("NameLength") = 12
         Dim nStart As Integer = Spoken.ToString.Length
         StartReading()
-        Pause(600)
+        Pause(800)
         If aLines.Length > 0 Then File.AppendAllText(LogFile, String.Join(vbCrLf, aLines) & vbCrLf)
-        Pause(700)
+        Pause(1000)
         WaitFor(Function()
                     SyncLock oSpeechTable
                         Return oSpeechTable.Select("Status=''").Length = 0
