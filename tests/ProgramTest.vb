@@ -68,7 +68,6 @@ Public MustInherit Class ProgramTest
     End Function
 
     Protected Shared Sub Pause(ByVal nMilliseconds As Integer)
-        WaitFor(Function() False, 0)
         Dim dStop As DateTime = DateTime.Now.AddMilliseconds(nMilliseconds)
         WaitFor(Function() DateTime.Now > dStop)
     End Sub
