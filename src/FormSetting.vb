@@ -275,8 +275,8 @@ Public Class FormSetting
         oRow = oHotkeyGrid.NewRow
         oRow.Item("Action") = cmbAction.SelectedValue
         oRow.Item("Mod") = SumKeys(chkAlt.Checked, chkCtrl.Checked, chkShift.Checked, chkWin.Checked)
-        ' The Tag holds the Keys code set in txbKey_KeyDown.
-        oRow.Item("Key") = txbKey.Tag
+        ' The Tag holds the Keys code set in txbKey_KeyDown; before any key press it is empty, taken as 0.
+        oRow.Item("Key") = CInt(txbKey.Tag)
         Dim k As Keys
         k = CInt(oRow.Item("Key"))
         oRow.Item("KeyDesc") = k.ToString

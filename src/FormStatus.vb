@@ -42,9 +42,11 @@ Public Class FormStatus
         SyncLock Module1.oSpeechTable
             If Module1.oSpeechTable.Rows.Count > oDvSpeech.Rows.Count Then
                 ' Assumes ids count up from zero in row order. With 5 rows shown, this selects ids of
-                ' 5 and up. Rows with an empty Status are not imported.
-                Rows = Module1.oSpeechTable.Select("id+1 > " & oDvSpeech.Rows.Count & " and Status <> ''")
+                ' 5 and up. Rows are imported in id order up to the first one with an empty Status, so
+                ' the shown count stays the next id to import.
+                Rows = Module1.oSpeechTable.Select("id+1 > " & oDvSpeech.Rows.Count, "Id")
                 For Each Row As DataRow In Rows
+                    If Row("Status") = String.Empty Then Exit For
                     oDvSpeech.ImportRow(Row)
                 Next
             End If

@@ -16,7 +16,7 @@ Public Class CommandTests
 
     <Fact>
     Public Sub PlayerCommandsToggleReplaceAndDelete()
-        Dim cSpoken As String = Command("player mute SamplePilot", "player listen SamplePilot", "player add SamplePilot:Sam", "player add NoColon")
+        Dim cSpoken As String = Command("player mute SamplePilot", "player listen SamplePilot", "player add SamplePilot:Sam", "player add NoColon", "player mute")
         Assert.Contains(">Sample Pilot, muted.<", cSpoken)
         Assert.Contains(">Sample Pilot, not listening.<", cSpoken)
         Assert.Contains(">Replaced player phonetic for, Sam<", cSpoken)
@@ -46,7 +46,7 @@ Public Class CommandTests
 
     <Fact>
     Public Sub DictCommandsAddReplaceAndDelete()
-        Dim cSpoken As String = Command("dict add wb#welcome back", "dict add u#you there", "dict del lol", "dict add nohash")
+        Dim cSpoken As String = Command("dict add wb#welcome back", "dict add u#you there", "dict del lol", "dict add nohash", "dict del")
         Assert.Contains(">Added word, welcome back<", cSpoken)
         Assert.Contains(">Replaced word by, you there<", cSpoken)
         Assert.Contains(">Deleted word, laughing out loud<", cSpoken)

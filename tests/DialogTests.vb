@@ -154,4 +154,19 @@ Public Class DialogTests
         Assert.False(RunningThread)
         Assert.False(oForm.chkMoveCurTop.Checked)
     End Sub
+
+    <Fact>
+    Public Sub StatusListsEachLineOnceWhenAnEarlierOneIsNotSpokenYet()
+        oSpeechTable.Rows.Add(0, "Team", "SamplePilot", "Read", "one", 1)
+        oSpeechTable.Rows.Add(1, "Team", "SamplePilot", "", "two", 1)
+        oSpeechTable.Rows.Add(2, "Team", "SamplePilot", "Read", "three", 1)
+        Main.mnuActionsShowStatus.PerformClick()
+        Dim oForm As FormStatus = Application.OpenForms.OfType(Of FormStatus).Single
+        Pause(1500)
+        oSpeechTable.Rows(1)("Status") = "Read"
+        Pause(1500)
+        Dim aShown() As Object = oForm.grdStatus.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Text").Value).ToArray
+        oForm.Close()
+        Assert.Equal(New Object() {"three", "two", "one"}, aShown)
+    End Sub
 End Class

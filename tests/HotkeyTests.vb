@@ -23,6 +23,11 @@ Public Class HotkeyTests
         OpenFromMenu(Of FormSetting)(Main.mnuOptionsSettings, _
             Sub(oForm)
                 oForm.tabcSetting.SelectedTab = oForm.tabHotkey
+                ' Add before any key press takes no key.
+                oForm.btnAdd.PerformClick()
+                Assert.Equal("None", oForm.grdHotkey.Rows(0).Cells("KeyDesc").Value)
+                oForm.grdHotkey.CurrentCell = oForm.grdHotkey.Rows(0).Cells(0)
+                oForm.btnDel.PerformClick()
                 oForm.cmbAction.SelectedValue = "Exit"
                 oForm.chkAlt.Checked = True
                 PressKey(oForm.txbKey, Keys.F6)

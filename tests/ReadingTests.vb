@@ -11,7 +11,8 @@ Public Class ReadingTests
         "C 1:SamplePilot> chat five", _
         "C 3:SamplePilot> chat six", _
         Say("E", "SamplePilot", "freq seven"), _
-        Say(" ", "SamplePilot", "public eight")}
+        Say(" ", "SamplePilot", "public eight"), _
+        "P Sam", "T Sam", "E Sam", Say(" ", "SamplePilot", "").TrimEnd}
 
     <Fact>
     Public Sub ReadsANewLineWithThePhoneticNameAndTheDictionary()

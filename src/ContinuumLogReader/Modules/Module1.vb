@@ -91,16 +91,18 @@ Module Module1
                     StartReading()
                 Case "Action : Stop"
                     SpeakVoice(ModuleVoice, True)
-                    SpeakVoice(ModuleVoice, "Stop")
                     StopReading()
+                    SpeakVoice(ModuleVoice, "Stop")
                 Case "Action : Skip"
                     SpeakVoice(ModuleVoice, True)
                     StopReading()
-                    Dim oDataRows() As DataRow = oSpeechTable.Select("Status=''")
-                    SpeakVoice(ModuleVoice, "Skip")
-                    For Each oDataRow As DataRow In oDataRows
-                        oDataRow("Status") = "Skip"
-                    Next
+                    SyncLock oSpeechTable
+                        Dim oDataRows() As DataRow = oSpeechTable.Select("Status=''")
+                        SpeakVoice(ModuleVoice, "Skip")
+                        For Each oDataRow As DataRow In oDataRows
+                            oDataRow("Status") = "Skip"
+                        Next
+                    End SyncLock
                     StartReading()
                 Case "Exit"
                     StopReading()
@@ -420,13 +422,14 @@ Module Module1
                                     '** Special case using "(xxxxxxx)>"
                                     cPlayer = cLine.Substring(3, cLine.IndexOf(")>") - 3)
                                     cText = cLine.Substring(cLine.IndexOf(")>") + 2)
-                                Else
+                                ElseIf cLine.Length >= 4 + oSettingRow("NameLength") Then
                                     cPlayer = cLine.Substring(2, oSettingRow("NameLength"))
                                     cText = cLine.Substring(4 + oSettingRow("NameLength"))
                                 End If
                             End If
                         Case "T"
                             '** Team message
+                            If cLine.Length < 4 + oSettingRow("NameLength") Then Exit Select
                             If oSettingRow("ListenTeam") = True Then
                                 cFrom = "Team"
                                 cPlayer = cLine.Substring(2, oSettingRow("NameLength"))
@@ -457,14 +460,14 @@ Module Module1
                             End If
                         Case "E"
                             '** Ship frequency message
-                            If oSettingRow("ListenFreq") = True Then
+                            If oSettingRow("ListenFreq") = True And cLine.Length >= 4 + oSettingRow("NameLength") Then
                                 cFrom = "Freq"
                                 cPlayer = cLine.Substring(2, oSettingRow("NameLength"))
                                 cText = cLine.Substring(4 + oSettingRow("NameLength"))
                             End If
                         Case " "
                             '** Public message
-                            If oSettingRow("ListenPub") And cLine.Length >= (3 + oSettingRow("NameLength")) Then
+                            If oSettingRow("ListenPub") And cLine.Length >= (4 + oSettingRow("NameLength")) Then
                                 If cLine.Substring(2 + oSettingRow("NameLength"), 1) = ">" Then
                                     cFrom = "Pub"
                                     cPlayer = cLine.Substring(2, oSettingRow("NameLength"))
@@ -515,15 +518,14 @@ Module Module1
                     If cPlayer <> String.Empty Then
                         aString = Split(cText, Space(1))
 
-                        oSpeechRow = oSpeechTable.NewRow
-                        oSpeechRow("Id") = oSpeechTable.Rows.Count
-                        oSpeechRow("From") = cFrom
-                        oSpeechRow("Player") = cPlayer
-                        oSpeechRow("Text") = cText
-                        oSpeechRow("Word") = aString.Length
-
                         ' The speech thread and the status window read this table while rows are added.
                         SyncLock oSpeechTable
+                            oSpeechRow = oSpeechTable.NewRow
+                            oSpeechRow("Id") = oSpeechTable.Rows.Count
+                            oSpeechRow("From") = cFrom
+                            oSpeechRow("Player") = cPlayer
+                            oSpeechRow("Text") = cText
+                            oSpeechRow("Word") = aString.Length
                             oSpeechTable.Rows.Add(oSpeechRow)
                         End SyncLock
                     End If
@@ -538,7 +540,7 @@ Module Module1
             Try
                 Threading.Thread.Sleep(250)
             Catch ex As ThreadInterruptedException
-                Exit Sub
+                Exit Do
             End Try
         Loop
 
@@ -680,6 +682,7 @@ Module Module1
 
         Select Case aCommand(0)
             Case "player"
+                If aCommand.Length < 3 Then Exit Sub
                 Select Case aCommand(1)
                     Case "mute" '// PLAYER MUTE
                         oDataRow = oData.Tables("Player").Rows.Find(cCommand.Substring(aCommand(0).Length + aCommand(1).Length + 2))
@@ -740,6 +743,7 @@ Module Module1
                 ListenTo(aCommand(1))
             Case "dict"
                 '// DICTIONARY SECTION
+                If aCommand.Length < 3 Then Exit Sub
                 Select Case aCommand(1)
                     Case "add" '// DICTIONARY ADD
                         cCommand = cCommand.Substring(aCommand(0).Length + aCommand(1).Length + 2)
