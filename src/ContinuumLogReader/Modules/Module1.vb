@@ -2,10 +2,7 @@ Imports ContinuumLogReader.Forms
 Imports System
 Imports System.Threading
 Imports System.Data
-Imports System.Data.OleDb
 Imports System.IO
-Imports System.IO.StreamReader
-Imports System.IO.FileStream
 Imports System.Runtime.InteropServices
 Imports SpeechLib
 
@@ -234,7 +231,7 @@ Module Module1
         AddColumn(oSpeechTable, "Word", "System.Int16", 0)
 
         ' Build voice list
-        Dim oLoop As Integer
+        Dim nLoop As Integer
         Dim oVoice As ISpeechObjectToken
 
         oVoiceName = New DataTable
@@ -243,13 +240,13 @@ Module Module1
         oPrimaryKey(0) = oVoiceName.Columns("Name")
         oVoiceName.PrimaryKey = oPrimaryKey
 
-        oLoop = 0
+        nLoop = 0
         For Each oVoice In ModuleVoice.GetVoices("", "")
             oDataRow = oVoiceName.NewRow
-            oDataRow("Id") = oLoop
+            oDataRow("Id") = nLoop
             oDataRow("Name") = oVoice.GetDescription
             oVoiceName.Rows.Add(oDataRow)
-            oLoop += 1
+            nLoop += 1
         Next
 
         ' Build action list
@@ -284,9 +281,9 @@ Module Module1
     Private Sub AddRowActionList(ByRef oDataTable As DataTable, ByVal cValue As String)
         Dim oDataRow As DataRow
 
-        oDataRow = oActionList.NewRow
+        oDataRow = oDataTable.NewRow
         oDataRow("Action") = cValue
-        oActionList.Rows.Add(oDataRow)
+        oDataTable.Rows.Add(oDataRow)
     End Sub
 
     '//
@@ -395,7 +392,6 @@ Module Module1
         End Try
 
         oReader = New StreamReader(oStream)
-        cLine = String.Empty
         If oStream.Length <> 0 And oSettingRow("LogReaderMode") = False Then
             oStream.Seek(-1, SeekOrigin.End)
         End If
