@@ -71,7 +71,6 @@ Public Class FormSetting
     End Sub
 
     Private Sub AddBindings()
-        oVoiceName = New DataTable
         oVoiceName = ContinuumLogReader.Modules.Module1.oVoiceName.Copy
         txbLogFile.DataBindings.Add("Text", oSetting, "LogFile")
         nudNameLength.DataBindings.Add("Value", oSetting, "NameLength")
@@ -118,10 +117,8 @@ Public Class FormSetting
 
     Private Sub btnLogFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLogFile.Click
         Dim odialog As New OpenFileDialog
-        Dim sFile As String
         If odialog.ShowDialog() = DialogResult.OK Then
-            sFile = odialog.FileName
-            txbLogFile.Text = sFile
+            txbLogFile.Text = odialog.FileName
             ' The box never had focus, so its binding is written here rather than on validation.
             txbLogFile.DataBindings("Text").WriteValue()
         End If
@@ -147,7 +144,7 @@ Public Class FormSetting
         ' ItemArray copying relies on oSetting having the same columns in the same order, which
         ' Copy ensures.
         oData.Tables("Setting").Rows(0).ItemArray = oSetting.Rows(0).ItemArray
-        ContinuumLogReader.Modules.Module1.SaveDataToXML()
+        SaveDataToXML()
         ' This runs after the shared tables hold the new rows.
         AddHotkey()
         Dispose()
@@ -169,14 +166,13 @@ Public Class FormSetting
         oVoice.AudioOutputStream = Nothing
         oVoice.Volume = Convert.ToInt32(nudVoiceVolume.Value)
         oVoice.Rate = Convert.ToInt32(nudVoiceRate.Value)
-        Dim oException As Exception
         Dim sText As String = "<pitch absmiddle=""" & nudVoicePitch.Value & """>" & _
         txbTest.Text & "</pitch>"
         Try
             ' The async flag makes Speak return at once, and the XML flag makes the pitch tag a
             ' command instead of spoken text.
             oVoice.Speak(sText, SpeechVoiceSpeakFlags.SVSFlagsAsync + SpeechVoiceSpeakFlags.SVSFIsXML)
-        Catch oException
+        Catch oException As Exception
             MessageBox.Show(oException.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 

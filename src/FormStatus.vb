@@ -1,18 +1,17 @@
 Imports ContinuumLogReader.Modules
 
 Public Class FormStatus
-    Dim oDvSpeech As DataTable
+    Dim oSpeech As DataTable
     Private Sub FormStatus_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         HelpProvider1.HelpNamespace = Application.StartupPath & "\" & "ContinuumLogReader.chm"
 
-        oDvSpeech = New DataTable
         ' Clone copies only the schema, so the grid starts empty and rows arrive through the
         ' refresh timer.
-        oDvSpeech = Module1.oSpeechTable.Clone
-        grdStatus.DataSource = oDvSpeech
+        oSpeech = Module1.oSpeechTable.Clone
+        grdStatus.DataSource = oSpeech
         ' The sort is set on the bound view, so rows imported later also show newest first.
         grdStatus.Sort(grdStatus.Columns(0), System.ComponentModel.ListSortDirection.Descending)
-        oDvSpeech.DefaultView.Sort = "Id DESC"
+        oSpeech.DefaultView.Sort = "Id DESC"
         ' These widths assume the speech table has at least six columns.
         grdStatus.Columns(0).Width = 50
         grdStatus.Columns(1).Width = 50
@@ -40,14 +39,14 @@ Public Class FormStatus
     Private Sub timRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timRefresh.Tick
         Dim Rows() As DataRow
         SyncLock Module1.oSpeechTable
-            If Module1.oSpeechTable.Rows.Count > oDvSpeech.Rows.Count Then
+            If Module1.oSpeechTable.Rows.Count > oSpeech.Rows.Count Then
                 ' Assumes ids count up from zero in row order. With 5 rows shown, this selects ids of
                 ' 5 and up. Rows are imported in id order up to the first one with an empty Status, so
                 ' the shown count stays the next id to import.
-                Rows = Module1.oSpeechTable.Select("id+1 > " & oDvSpeech.Rows.Count, "Id")
+                Rows = Module1.oSpeechTable.Select("id+1 > " & oSpeech.Rows.Count, "Id")
                 For Each Row As DataRow In Rows
                     If Row("Status") = String.Empty Then Exit For
-                    oDvSpeech.ImportRow(Row)
+                    oSpeech.ImportRow(Row)
                 Next
             End If
         End SyncLock
