@@ -9,7 +9,7 @@ Public Class FormPlayer
         ' on Save.
         oPlayer = oData.Tables("Player").Copy
         grdPlayer.DataSource = oPlayer
-        BindingContext.Item(oPlayer).Position() = 0
+        BindingContext(oPlayer).Position = 0
         grdPlayer.Sort(grdPlayer.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         grdPlayer.Columns(0).Width = 125
         grdPlayer.Columns(1).Width = 125
@@ -20,7 +20,7 @@ Public Class FormPlayer
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Dim oRow As DataRow
         ' Commit the row still being edited, or its last change would be missing from the copy.
-        BindingContext.Item(oPlayer).EndCurrentEdit()
+        BindingContext(oPlayer).EndCurrentEdit()
         ' Clearing first makes the copy replace the stored list rather than add to it.
         oData.Tables("Player").Rows.Clear()
         For Each oRow In oPlayer.Rows
